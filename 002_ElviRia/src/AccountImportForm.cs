@@ -1,0 +1,115 @@
+using Aspose.Email.Clients.Exchange.WebService;
+using System;
+using System.Collections.Generic;
+using System.Windows.Forms;
+
+public sealed partial class AccountImportForm : Form
+{
+    /// <summary>
+    /// Holds the first CSV column of every line in file order, including any header row. Each
+    /// upload refills it, and callers read it through GetAccountNames.
+    /// </summary>
+    private List<string> accountNames = new List<string>();
+    private IEWSClient client;
+
+    /// <summary>
+    /// The client is only stored for the caller; nothing in this form uses it.
+    /// </summary>
+    public AccountImportForm(IEWSClient oService)
+    {
+        this.InitializeComponent();
+        this.SetClient(oService);
+    }
+
+    public List<string> GetAccountNames()
+    {
+        return this.accountNames;
+    }
+
+    public void SetAccountNames(List<string> value)
+    {
+        this.accountNames = value;
+    }
+
+    public IEWSClient GetClient()
+    {
+        return this.client;
+    }
+
+    public void SetClient(IEWSClient value)
+    {
+        this.client = value;
+    }
+
+    private void UploadButton_Click(object sender, EventArgs e)
+    {
+        if (this.openCsvFileDialog.ShowDialog() == DialogResult.OK)
+        {
+            this.csvPathTextBox.Text = this.openCsvFileDialog.FileName;
+            try
+            {
+                string[] strData = System.IO.File.ReadAllLines(this.csvPathTextBox.Text);
+                // Clearing happens after ReadAllLines, so a failed read keeps the previous list
+                // and view and only shows the exception message.
+                this.mailboxListView.Items.Clear();
+                // This clears the same list instance that SetAccountNames handed in, so the
+                // caller's reference sees the change.
+                this.GetAccountNames().Clear();
+                string[] array = strData;
+                for (int i = 0; i < array.Length; i++)
+                {
+                    string str = array[i];
+                    ListViewItem lstVwPstData = new ListViewItem();
+                    string[] info = str.Split(new char[]
+                    {
+                        ','
+                    });
+                    this.GetAccountNames().Add(info[0]);
+                    lstVwPstData.Text = info[0];
+                    if (!this.mailboxListView.Items.Contains(lstVwPstData))
+                    {
+                        this.mailboxListView.Items.Add(lstVwPstData);
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                MessageBox.Show(ex.Message, "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+            }
+        }
+    }
+    private void CancelButton_Click(object sender, EventArgs e)
+    {
+        base.DialogResult = DialogResult.Cancel;
+    }
+    /// <summary>
+    /// The path box can be typed into, so a non-empty path alone doesn't prove a load. The item
+    /// count check ensures at least one line was read before returning OK.
+    /// </summary>
+    private void NextButton_Click(object sender, EventArgs e)
+    {
+        if (this.csvPathTextBox.Text == string.Empty)
+        {
+            MessageBox.Show("Please select the mailboxes to separate.", "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+            return;
+        }
+        if (this.mailboxListView.Items.Count <= 0)
+        {
+            MessageBox.Show("Please upload a CSV file containing the user mailboxes.", "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+            return;
+        }
+        try
+        {
+            base.DialogResult = DialogResult.OK;
+        }
+        catch (Exception)
+        {
+            MessageBox.Show("Please select the mailboxes to separate.", "E-Folders Creation", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+        }
+    }
+    private void HelpVideoLinkLabel_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
+    {
+        SplashForm2 fdAzureDomain = new SplashForm2();
+        fdAzureDomain.ShowDialog();
+    }
+}
