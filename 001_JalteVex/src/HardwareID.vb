@@ -92,6 +92,37 @@ Public Class HardwareID
         End Try
     End Function
 
+    ''' <summary>
+    ''' Joins the gathered values, one per slot with a separator, so an empty value (as everywhere
+    ''' WMI is absent) still keeps its place, and each mode adds slots of its own. The joined text is
+    ''' hashed with the salt appended.
+    ''' </summary>
+    Private Function str1NoAPI(ByVal saltValue As String) As String
+        Dim values As New List(Of String)
+
+        values.Add(GetQuery1Value1())
+        values.Add(GetQuery2Value())
+        values.Add(GetQuery3Value1())
+        values.Add(GetQuery4Value1())
+        values.Add(GetMacAddresses())
+
+        If moreDistinctMode Then
+            values.Add(GetQuery1Value2())
+            values.Add(GetQuery3Value2())
+            values.Add(CStr(GetQuery3Value3()))
+            values.Add(GetQuery4Value2())
+            values.Add(GetRelatedDeviceValue())
+        End If
+
+        If terminalServicesMode Then
+            values.Add(GetCurrentUserName())
+        End If
+
+        Dim bytes() As Byte = Hashes.StringHashBytes(ResourceStringCache.GetString(2102027011), String.Join("|", values) & "|", saltValue)
+
+        Return BitConverter.ToString(bytes).Replace("-", String.Empty)
+    End Function
+
     Private Function GetQuery1Value1() As String
         Dim result As String = String.Empty
 

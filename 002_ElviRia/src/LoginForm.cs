@@ -116,7 +116,7 @@ public sealed partial class LoginForm : Form
     {
         if (this.modernAuthRadioButton.Checked == true)
         {
-            if (this.licenseInterface.MyLicense.BlockedFeatures.Contains("Office 365 ModernAuth Login"))
+            if (this.licenseInterface.MyLicense?.BlockedFeatures.Contains("Office 365 ModernAuth Login") == true)
             {
                 MessageBox.Show("This feature is not available in the current version, Please upgrade your product.", "Upgrade", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
                 return;

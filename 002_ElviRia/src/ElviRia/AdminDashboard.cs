@@ -5,11 +5,9 @@ using System.Drawing;
 using System.Windows.Forms;
 using System.Threading;
 using Aspose.Email;
-using Aspose.Email.Exchange;
+using Aspose.Email.Clients.Exchange.WebService;
 using Aspose.Email.Storage.Pst;
-using Aspose.Email.Mail;
-using Aspose.Email.Appointment;
-using Aspose.Email.Contacts;
+using JalteVex.EasyIntegration;
 
 namespace ElviRia
 {
@@ -189,7 +187,7 @@ namespace ElviRia
                         else
                         {
                             Demo = true;
-                            ActivateNow an = new ActivateNow();
+                            ActivationForm an = new ActivationForm();
                             an.ShowDialog();
                         }
                     }
@@ -319,7 +317,7 @@ namespace ElviRia
         // Activate Now
         private void toolStripActivate_Click(object sender, EventArgs e)
         {
-            ActivateNow an = new ActivateNow();
+            ActivationForm an = new ActivationForm();
             an.ShowDialog();
         }
 
@@ -479,13 +477,13 @@ namespace ElviRia
         // About Us Clicked
         private void aboutUsToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            AboutUs about = new AboutUs();
+            AboutForm about = new AboutForm();
             about.ShowDialog();
         }
         // Offline Activation Clicked
         private void offlineActivationToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            frmOfflineLicense off = new frmOfflineLicense();
+            RegistrationForm off = new RegistrationForm();
             off.ShowDialog();
         }
 
