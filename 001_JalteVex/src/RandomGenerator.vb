@@ -17,7 +17,6 @@ Friend Class RandomGenerator
 
         Dim range As Long = CLng(maxValue) - CLng(minValue)
         If range <= 1 Then Return minValue
-        range += 1
 
         ' Draws above the largest multiple of range are rejected, so every value is equally likely.
         Dim limit As Long = (4294967296L \ range) * range

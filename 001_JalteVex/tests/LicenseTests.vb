@@ -96,6 +96,9 @@ Public Class LicenseTests
                 Assert.Null(Registry.GetValue(chunk.LicenseRegistryFullPath, chunk.RegistryValueName, Nothing))
             Finally
                 Registry.CurrentUser.DeleteSubKeyTree(testKey, False)
+                Using parent = Registry.CurrentUser.OpenSubKey("Software\JalteVexTests")
+                    If parent IsNot Nothing AndAlso parent.SubKeyCount = 0 Then Registry.CurrentUser.DeleteSubKey("Software\JalteVexTests", False)
+                End Using
             End Try
         End Using
     End Sub

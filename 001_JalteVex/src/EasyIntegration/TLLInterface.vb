@@ -465,7 +465,7 @@ Public Class TLLInterface
             "The licence has been activated. Thank you!",
             "The licence server cannot be reached. Do you want to activate manually?",
             "This serial number needs an activation key. Please enter the key.",
-            "Licence files (*.lic)|*.lic|All files (*.*)|*.*|Licence files",
+            "Licence files (*.lic)|*.lic|All files (*.*)|*.*|Licence files|",
             "Registering the licence file, please wait...",
             "Activation key",
             "Serial number",
