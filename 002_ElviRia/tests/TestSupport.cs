@@ -59,8 +59,8 @@ internal static class UI
 }
 
 /// <summary>
-/// Answers the dialogs that open while a test runs: records each message box's text and presses
-/// its button for Answer; other new forms are recorded and handed to OnForm.
+/// Answers the dialogs that open while a test runs: records each message box's text and closes it
+/// with Answer; other new forms are recorded and handed to OnForm.
 /// </summary>
 internal sealed class Dialogs : IDisposable
 {
@@ -93,8 +93,7 @@ internal sealed class Dialogs : IDisposable
             if (form.GetType().Name == "MessageBoxForm")
             {
                 Messages.Add(UI.Get<string>(form, "msgbox_text"));
-                Button[] buttons = UI.Get<Button[]>(form, "buttons").Where(b => b != null).ToArray();
-                (buttons.FirstOrDefault(b => b.DialogResult == Answer) ?? buttons[0]).PerformClick();
+                form.DialogResult = Answer;
             }
             else
             {
