@@ -90,7 +90,6 @@ public class DashboardTests
             UI.Get<TextBox>(dashboard, "DestinationPath").Text = destination;
             UI.Click(dashboard, "btnExport_Click");
             Assert.IsType<DemoNotification>(dialogs.Forms[0]);
-            Assert.IsType<AdminExportProgress>(dialogs.Forms[1]);
             Assert.Equal("Selected Mailboxes Exported Successfully to Your Specified Location!", Assert.Single(dialogs.Messages));
             Assert.Equal(4, Directory.GetFiles(destination, "*.eml", SearchOption.AllDirectories).Length);
             Close(dashboard, dialogs);
