@@ -1,6 +1,5 @@
 // STAND-IN for Aspose.Email's Exchange mailbox, folder and message descriptions (see
 // License.cs). Their URIs are the stand-in EWS client's own "mailstore://" strings.
-using System.Collections;
 using System.Collections.Generic;
 
 namespace Aspose.Email.Clients.Exchange
@@ -34,29 +33,8 @@ namespace Aspose.Email.Clients.Exchange
         public string DisplayName { get; private set; }
     }
 
-    public class ExchangeFolderInfoCollection : IEnumerable<ExchangeFolderInfo>
+    public class ExchangeFolderInfoCollection : List<ExchangeFolderInfo>
     {
-        private readonly List<ExchangeFolderInfo> items;
-
-        internal ExchangeFolderInfoCollection(List<ExchangeFolderInfo> items)
-        {
-            this.items = items;
-        }
-
-        public int Count
-        {
-            get { return this.items.Count; }
-        }
-
-        public IEnumerator<ExchangeFolderInfo> GetEnumerator()
-        {
-            return this.items.GetEnumerator();
-        }
-
-        IEnumerator IEnumerable.GetEnumerator()
-        {
-            return this.GetEnumerator();
-        }
     }
 
     public class ExchangeMessageInfo
@@ -69,28 +47,7 @@ namespace Aspose.Email.Clients.Exchange
         public string UniqueUri { get; private set; }
     }
 
-    public class ExchangeMessageInfoCollection : IEnumerable<ExchangeMessageInfo>
+    public class ExchangeMessageInfoCollection : List<ExchangeMessageInfo>
     {
-        private readonly List<ExchangeMessageInfo> items;
-
-        internal ExchangeMessageInfoCollection(List<ExchangeMessageInfo> items)
-        {
-            this.items = items;
-        }
-
-        public int Count
-        {
-            get { return this.items.Count; }
-        }
-
-        public IEnumerator<ExchangeMessageInfo> GetEnumerator()
-        {
-            return this.items.GetEnumerator();
-        }
-
-        IEnumerator IEnumerable.GetEnumerator()
-        {
-            return this.GetEnumerator();
-        }
     }
 }

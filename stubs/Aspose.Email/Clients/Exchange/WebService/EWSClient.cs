@@ -95,7 +95,7 @@ namespace Aspose.Email.Clients.Exchange.WebService
         {
             int depth;
             string path = this.ResolveDirectory(parentFolderUri, out depth);
-            List<ExchangeFolderInfo> folders = new List<ExchangeFolderInfo>();
+            ExchangeFolderInfoCollection folders = new ExchangeFolderInfoCollection();
             foreach (string name in Directory.GetDirectories(path).Select(Path.GetFileName).OrderBy(n => n, StringComparer.Ordinal))
             {
                 if (depth == 0 && IsContactsOrCalendar(name))
@@ -104,15 +104,14 @@ namespace Aspose.Email.Clients.Exchange.WebService
                 }
                 folders.Add(new ExchangeFolderInfo(Child(parentFolderUri, name), name));
             }
-            return new ExchangeFolderInfoCollection(folders);
+            return folders;
         }
 
         public ExchangeMessageInfoCollection ListMessages(string folder)
         {
-            List<ExchangeMessageInfo> messages = this.ListFiles(folder, "*.eml")
-                .Select(name => new ExchangeMessageInfo(Child(folder, name)))
-                .ToList();
-            return new ExchangeMessageInfoCollection(messages);
+            ExchangeMessageInfoCollection messages = new ExchangeMessageInfoCollection();
+            messages.AddRange(this.ListFiles(folder, "*.eml").Select(name => new ExchangeMessageInfo(Child(folder, name))));
+            return messages;
         }
 
         public MailMessage FetchMessage(string uri)
