@@ -6,7 +6,8 @@ static class Program
 {
     /// <summary>
     /// Sign-in, then the mailbox import, then the dashboard as the main window. Closing either
-    /// dialog without OK ends the program.
+    /// dialog without OK ends the program. The dashboard is shown modally, as its Cancel button
+    /// closes it through DialogResult.
     /// </summary>
     [STAThread]
     static void Main()
@@ -23,6 +24,6 @@ static class Program
         {
             return;
         }
-        Application.Run(new AdminDashboard(import.GetClient(), import.GetAccountNames()));
+        new AdminDashboard(import.GetClient(), import.GetAccountNames()).ShowDialog();
     }
 }
