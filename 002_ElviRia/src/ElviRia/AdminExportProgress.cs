@@ -28,12 +28,12 @@ namespace ElviRia
 
         public IEWSClient Client { get; set; }
         public List<string> Mailboxes { get; set; }
-        public string Kind { get; set; }
-        public string Destination { get; set; }
-        public bool DateFilter { get; set; }
-        public DateTime From { get; set; }
-        public DateTime To { get; set; }
-        public bool Demo { get; set; }
+        private readonly string Kind;
+        private readonly string Destination;
+        private readonly bool DateFilter;
+        private readonly DateTime From;
+        private readonly DateTime To;
+        private readonly bool Demo;
 
         private Label statusLabel;
         private ProgressBar progressBar;
