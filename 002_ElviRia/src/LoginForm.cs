@@ -199,7 +199,7 @@ public sealed partial class LoginForm : Form
     private static async Task<string> AcquireAccessTokenAsync(AppSettings oCredentials)
     {
         // Configure the MSAL client to get tokens
-        var IOCW = ConfidentialClientApplicationBuilder.Create(oCredentials.GetPassword()).WithClientSecret(oCredentials.GetDatabase()).WithTenantId(oCredentials.GetUser()).Build();
+        var IOCW = ConfidentialClientApplicationBuilder.Create(oCredentials.GetUser()).WithClientSecret(oCredentials.GetDatabase()).WithTenantId(oCredentials.GetPassword()).Build();
         try
         {
             var strToken = await (IOCW.AcquireTokenForClient(oCredentials.GetTags())).ExecuteAsync();

@@ -1,17 +1,18 @@
 using System;
+using System.IO;
 using System.Windows.Forms;
 using Xunit;
 
 public class SignInTests
 {
-    private static LoginForm SignIn(string clientId, string email, bool modern, Dialogs dialogs, Func<LoginForm, bool> done)
+    private static LoginForm SignIn(string clientId, string email, bool modern, Dialogs dialogs, Func<LoginForm, bool> done, string tenantId = "tenant")
     {
         Environment.SetEnvironmentVariable("ELVIRIA_MAILSTORE", UI.RepoPath("stubs/mailstore"));
         LoginForm login = new LoginForm();
         dialogs.Ignore(login);
         login.Show();
         UI.Get<TextBox>(login, "clientIdTextBox").Text = clientId;
-        UI.Get<TextBox>(login, "tenantIdTextBox").Text = "tenant";
+        UI.Get<TextBox>(login, "tenantIdTextBox").Text = tenantId;
         UI.Get<TextBox>(login, "clientSecretTextBox").Text = "secret";
         UI.Get<TextBox>(login, "emailTextBox").Text = email;
         UI.Get<RadioButton>(login, "modernAuthRadioButton").Checked = modern;
@@ -64,6 +65,27 @@ public class SignInTests
             Assert.Equal("Please enter your client Id.", dialogs.Messages[0]);
             Assert.Contains("401", dialogs.Messages[1]);
             Assert.Null(login.GetExchangeClient());
+        }
+    }
+
+    [Fact]
+    public void EmptyTenantIdIsWhatTheSignInServiceRefuses()
+    {
+        TextWriter console = Console.Out;
+        StringWriter written = new StringWriter();
+        Console.SetOut(TextWriter.Synchronized(written));
+        try
+        {
+            using (Dialogs dialogs = new Dialogs())
+            using (LoginForm login = SignIn("client", "admin@contoso.example", false, dialogs, form => dialogs.Messages.Count == 2, string.Empty))
+            {
+                Assert.Equal("Please enter the tenant ID.", dialogs.Messages[0]);
+                Assert.Contains("No tenant id was given.", written.ToString());
+            }
+        }
+        finally
+        {
+            Console.SetOut(console);
         }
     }
 }
