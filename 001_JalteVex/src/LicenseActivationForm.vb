@@ -395,6 +395,9 @@ Friend NotInheritable Class LicenseActivationForm
     ''' </summary>
     Private Sub ShowOptions()
 
+        ' Visible while the form shrinks, so that the bottom-anchored panel moves with it (a hidden
+        ' one stays put under Mono); hidden again below.
+        ActionPanel.Visible = True
         'shrink the form back down
         Me.Height -= ActionPanel.Height
         PurchaseButton.Top += ActionPanel.Height

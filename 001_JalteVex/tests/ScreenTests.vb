@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -47,6 +48,9 @@ Public Class ScreenTests
                 Using dialog As New OpenFileDialog
                     dialog.Filter = frm.Messages(11) & ResourceStringCache.GetString(2102022387)
                 End Using
+                ' Expanded, the options panel lies inside the form.
+                GetType(LicenseActivationForm).GetMethod("ExpandPictureBox_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {frm.ExpandPictureBox, EventArgs.Empty})
+                Assert.True(frm.ClientRectangle.Contains(frm.ActionPanel.Bounds), frm.ActionPanel.Bounds.ToString() & " " & frm.ClientSize.ToString())
                 frm.CloseButton.PerformClick()
             End Sub)
 
