@@ -6,8 +6,8 @@ using System.Windows.Forms;
 public sealed partial class AccountImportForm : Form
 {
     /// <summary>
-    /// Holds the first CSV column of every line in file order, including any header row. Each
-    /// upload refills it, and callers read it through GetAccountNames.
+    /// Holds the first CSV column of every line in file order, including any header row, each
+    /// name once. Each upload refills it, and callers read it through GetAccountNames.
     /// </summary>
     private List<string> accountNames = new List<string>();
     private IEWSClient client;
@@ -64,10 +64,11 @@ public sealed partial class AccountImportForm : Form
                     {
                         ','
                     });
-                    this.GetAccountNames().Add(info[0]);
                     lstVwPstData.Text = info[0];
-                    if (!this.mailboxListView.Items.Contains(lstVwPstData))
+                    lstVwPstData.Name = info[0];
+                    if (!this.mailboxListView.Items.ContainsKey(info[0]))
                     {
+                        this.GetAccountNames().Add(info[0]);
                         this.mailboxListView.Items.Add(lstVwPstData);
                     }
                 }
@@ -111,5 +112,6 @@ public sealed partial class AccountImportForm : Form
     {
         SplashForm2 fdAzureDomain = new SplashForm2();
         fdAzureDomain.ShowDialog();
+        fdAzureDomain.Dispose();
     }
 }

@@ -18,8 +18,8 @@ internal sealed class ExchangeAuthenticator
 
         // The token is app-only, so the host from GetHost is the identity paired with it.
         NetworkCredential credentials = new OAuthNetworkCredential(mgSetting.GetHost(), accessToken);
-        // Create EWSClient class instance
-        IEWSClient ewsClient = EWSClient.GetEWSClient(ResourceStrings.agc(1511170449), credentials);
+        // Create EWSClient class instance; without a token there is none
+        IEWSClient ewsClient = accessToken == null ? null : EWSClient.GetEWSClient(ResourceStrings.agc(1511170449), credentials);
         if (ewsClient != null)
         {
             // Set explicit Timeout
@@ -36,7 +36,7 @@ internal sealed class ExchangeAuthenticator
     public static async Task<AuthContext> CreateSessionAsync(AppSettings mySetting)
     {
         // Create PublicClient application with required config
-        IPublicClientApplication publicClientApplication = PublicClientApplicationBuilder.Create(mySetting.GetPassword()).WithTenantId(mySetting.GetUser()).WithRedirectUri(mySetting.GetEndpoint()).Build();
+        IPublicClientApplication publicClientApplication = PublicClientApplicationBuilder.Create(mySetting.GetUser()).WithTenantId(mySetting.GetPassword()).WithRedirectUri(mySetting.GetEndpoint()).Build();
 
         AuthenticationResult authResults = null;
         try
@@ -73,11 +73,10 @@ internal sealed class ExchangeAuthenticator
     public static async Task<string> GetConfidentialTokenAsync(AppSettings mgSetting)
     {
         IConfidentialClientApplication app;
-        // The client ID, secret and tenant come from GetPassword, GetDatabase and GetUser.
-        app = ConfidentialClientApplicationBuilder.Create(mgSetting.GetPassword()).WithClientSecret(mgSetting.GetDatabase()).WithTenantId(mgSetting.GetUser()).Build();
+        // The client ID, secret and tenant come from GetUser, GetDatabase and GetPassword.
+        app = ConfidentialClientApplicationBuilder.Create(mgSetting.GetUser()).WithClientSecret(mgSetting.GetDatabase()).WithTenantId(mgSetting.GetPassword()).Build();
 
-        // Any failure yields null. MSAL errors are dropped silently, and other errors are written
-        // to the console.
+        // Any failure yields null and is written to the console.
         try
         {
             AuthenticationResult authResults = await app.AcquireTokenForClient(mgSetting.GetTags()).ExecuteAsync();
@@ -87,7 +86,7 @@ internal sealed class ExchangeAuthenticator
         }
         catch (MsalException e)
         {
-            _ = e.ErrorCode;
+            Console.WriteLine("Error Acquiring Token:\n" + e);
         }
         catch (Exception exception)
         {

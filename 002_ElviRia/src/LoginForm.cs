@@ -137,31 +137,37 @@ public sealed partial class LoginForm : Form
     }
     private async void SignIn()
     {
-        this.Invoke(new MethodInvoker(ValidateInput));
+        if (!(bool)this.Invoke(new Func<bool>(ValidateInput)))
+        {
+            return;
+        }
         try
         {
             this.Invoke(new MethodInvoker(ShowLoading));
             AppSettings oCredentials = new AppSettings();
-            oCredentials.SetHost(this.emailTextBox.Text);
-            oCredentials.SetUser(this.clientIdTextBox.Text);
-            oCredentials.SetPassword(this.tenantIdTextBox.Text);
-            oCredentials.SetDatabase(this.clientSecretTextBox.Text);
+            this.Invoke(new MethodInvoker(delegate ()
+            {
+                oCredentials.SetHost(this.emailTextBox.Text);
+                oCredentials.SetUser(this.clientIdTextBox.Text);
+                oCredentials.SetPassword(this.tenantIdTextBox.Text);
+                oCredentials.SetDatabase(this.clientSecretTextBox.Text);
+            }));
             var strToken = await AcquireAccessTokenAsync(oCredentials);
             // The access token is sent as an OAuth credential, with the e-mail text as the user
-            // name.
+            // name. Without a token there is no client, and the sign-in counts as refused.
             NetworkCredential NC = new OAuthNetworkCredential(oCredentials.GetHost(), strToken);
-            this.SetExchangeClient(EWSClient.GetEWSClient("https://outlook.office365.com/EWS/Exchange.asmx", NC));
+            this.SetExchangeClient(strToken == null ? null : EWSClient.GetEWSClient("https://outlook.office365.com/EWS/Exchange.asmx", NC));
             if (this.GetExchangeClient() != null)
             {
                 this.GetExchangeClient().Timeout = 1000000;
-                this.SetMailboxAddress(this.emailTextBox.Text);
+                this.SetMailboxAddress(oCredentials.GetHost());
                 // Setting OK closes the modal dialog. The caller then reads GetExchangeClient and
                 // GetMailboxAddress.
-                base.DialogResult = DialogResult.OK;
+                this.Invoke(new MethodInvoker(delegate () { base.DialogResult = DialogResult.OK; }));
             }
             else
             {
-                MessageBox.Show(this, "Please check the entered details.", "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Hand);
+                this.Invoke(new MethodInvoker(delegate () { MessageBox.Show(this, "Please check the entered details.", "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Hand); }));
                 this.Invoke(new MethodInvoker(ResetInput));
             }
             this.Invoke(new MethodInvoker(HideLoading));
@@ -170,6 +176,7 @@ public sealed partial class LoginForm : Form
         {
             this.Invoke(new MethodInvoker(delegate ()
             {
+                this.HideLoading();
                 try
                 {
                     // The name-resolution message is matched case-insensitively to show a
@@ -188,8 +195,13 @@ public sealed partial class LoginForm : Form
                 }
             }));
         }
-        catch (Exception)
+        catch (Exception ex)
         {
+            this.Invoke(new MethodInvoker(delegate ()
+            {
+                this.HideLoading();
+                MessageBox.Show(ex.Message, "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Hand);
+            }));
         }
     }
     /// <summary>
@@ -217,29 +229,31 @@ public sealed partial class LoginForm : Form
     }
     /// <summary>
     /// Checks the fields in the order client ID, tenant ID, secret, e-mail, and reports only the
-    /// first empty one per call.
+    /// first empty one per call. False stops the sign-in.
     /// </summary>
-    private void ValidateInput()
+    private bool ValidateInput()
     {
         if (this.clientIdTextBox.Text == null || this.clientIdTextBox.Text == string.Empty)
         {
             MessageBox.Show(this, "Please enter your client Id.", "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Hand);
-            return;
+            return false;
         }
         if (this.tenantIdTextBox.Text == null || this.tenantIdTextBox.Text == string.Empty)
         {
             MessageBox.Show(this, "Please enter the tenant ID.", "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Hand);
-            return;
+            return false;
         }
         if (this.clientSecretTextBox.Text == null || this.clientSecretTextBox.Text == string.Empty)
         {
             MessageBox.Show(this, "Please enter the client secret.", "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Hand);
-            return;
+            return false;
         }
         if (this.emailTextBox.Text == null || this.emailTextBox.Text == string.Empty)
         {
             MessageBox.Show(this, "Please enter your Email address.", "NordeLix", MessageBoxButtons.OK, MessageBoxIcon.Hand);
+            return false;
         }
+        return true;
     }
     private void ShowLoading()
     {

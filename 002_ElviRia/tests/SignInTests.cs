@@ -1,18 +1,20 @@
 using System;
 using System.IO;
+using System.Reflection;
+using System.Threading.Tasks;
 using System.Windows.Forms;
 using Xunit;
 
 public class SignInTests
 {
-    private static LoginForm SignIn(string clientId, string email, bool modern, Dialogs dialogs, Func<LoginForm, bool> done, string tenantId = "tenant")
+    private static LoginForm SignIn(string clientId, string email, bool modern, Dialogs dialogs, Func<LoginForm, bool> done)
     {
         Environment.SetEnvironmentVariable("ELVIRIA_MAILSTORE", UI.RepoPath("stubs/mailstore"));
         LoginForm login = new LoginForm();
         dialogs.Ignore(login);
         login.Show();
         UI.Get<TextBox>(login, "clientIdTextBox").Text = clientId;
-        UI.Get<TextBox>(login, "tenantIdTextBox").Text = tenantId;
+        UI.Get<TextBox>(login, "tenantIdTextBox").Text = "tenant";
         UI.Get<TextBox>(login, "clientSecretTextBox").Text = "secret";
         UI.Get<TextBox>(login, "emailTextBox").Text = email;
         UI.Get<RadioButton>(login, "modernAuthRadioButton").Checked = modern;
@@ -46,42 +48,54 @@ public class SignInTests
     [Fact]
     public void RefusedSignInAsksToCheckTheDetailsAndClearsTheFields()
     {
-        using (Dialogs dialogs = new Dialogs())
-        using (LoginForm login = SignIn("client", "nobody@contoso.example", false, dialogs, form => dialogs.Messages.Count == 1))
+        // As under a debugger: a control touched off its own thread throws.
+        Control.CheckForIllegalCrossThreadCalls = true;
+        try
         {
-            Assert.Equal("Please check the entered details.", dialogs.Messages[0]);
-            UI.PumpUntil(() => UI.Get<TextBox>(login, "emailTextBox").Text == string.Empty);
-            Assert.Equal(string.Empty, UI.Get<TextBox>(login, "clientIdTextBox").Text);
-            Assert.NotEqual(DialogResult.OK, login.DialogResult);
+            using (Dialogs dialogs = new Dialogs())
+            using (LoginForm login = SignIn("client", "nobody@contoso.example", false, dialogs, form => dialogs.Messages.Count == 1))
+            {
+                Assert.Equal("Please check the entered details.", dialogs.Messages[0]);
+                UI.PumpUntil(() => UI.Get<TextBox>(login, "emailTextBox").Text == string.Empty);
+                Assert.Equal(string.Empty, UI.Get<TextBox>(login, "clientIdTextBox").Text);
+                Assert.NotEqual(DialogResult.OK, login.DialogResult);
+            }
+        }
+        finally
+        {
+            Control.CheckForIllegalCrossThreadCalls = false;
         }
     }
 
     [Fact]
-    public void EmptyFieldShowsItsMessageAndTheTokenlessSignInIsRefused()
+    public void EmptyFieldShowsItsMessageAndStopsTheSignIn()
     {
         using (Dialogs dialogs = new Dialogs())
-        using (LoginForm login = SignIn(string.Empty, "admin@contoso.example", false, dialogs, form => dialogs.Messages.Count == 2))
+        using (LoginForm login = SignIn(string.Empty, "admin@contoso.example", false, dialogs, form => dialogs.Messages.Count == 1))
         {
-            Assert.Equal("Please enter your client Id.", dialogs.Messages[0]);
-            Assert.Contains("401", dialogs.Messages[1]);
+            DateTime settled = DateTime.Now.AddSeconds(1);
+            UI.PumpUntil(() => DateTime.Now > settled);
+            Assert.Equal(new[] { "Please enter your client Id." }, dialogs.Messages);
+            Assert.False(UI.Get<PictureBox>(login, "loadingPictureBox").Visible);
             Assert.Null(login.GetExchangeClient());
         }
     }
 
     [Fact]
-    public void EmptyTenantIdIsWhatTheSignInServiceRefuses()
+    public void TokenRequestSendsTheTenantIdAsTenantId()
     {
         TextWriter console = Console.Out;
         StringWriter written = new StringWriter();
         Console.SetOut(TextWriter.Synchronized(written));
         try
         {
-            using (Dialogs dialogs = new Dialogs())
-            using (LoginForm login = SignIn("client", "admin@contoso.example", false, dialogs, form => dialogs.Messages.Count == 2, string.Empty))
-            {
-                Assert.Equal("Please enter the tenant ID.", dialogs.Messages[0]);
-                Assert.Contains("No tenant id was given.", written.ToString());
-            }
+            AppSettings settings = new AppSettings();
+            settings.SetUser("client");
+            settings.SetPassword(string.Empty);
+            settings.SetDatabase("secret");
+            MethodInfo acquire = typeof(LoginForm).GetMethod("AcquireAccessTokenAsync", BindingFlags.Static | BindingFlags.NonPublic);
+            Assert.Null(((Task<string>)acquire.Invoke(null, new object[] { settings })).Result);
+            Assert.Contains("No tenant id was given.", written.ToString());
         }
         finally
         {
