@@ -91,12 +91,13 @@ Public Class Hashes
             Return ResourceStringCache.GetString(2102029672)
         End If
 
-        Dim data As FileStream = File.OpenRead(file_name)
-        ' Hashing starts from the beginning of the file.
-        data.Position = 0
+        Dim bytes() As Byte
+        Using data As FileStream = File.OpenRead(file_name)
+            ' Hashing starts from the beginning of the file.
+            data.Position = 0
 
-        Dim bytes() As Byte = hash.ComputeHash(data)
-        data.Close()
+            bytes = hash.ComputeHash(data)
+        End Using
 
         Return ToHexString(bytes)
     End Function
@@ -116,11 +117,12 @@ Public Class Hashes
             Return Nothing
         End If
 
-        Dim data As FileStream = File.OpenRead(file_name)
-        data.Position = 0
+        Dim bytes() As Byte
+        Using data As FileStream = File.OpenRead(file_name)
+            data.Position = 0
 
-        Dim bytes() As Byte = hash.ComputeHash(data)
-        data.Close()
+            bytes = hash.ComputeHash(data)
+        End Using
 
         Return bytes
     End Function

@@ -70,7 +70,7 @@ Public Class HelperTests
 
         Dim plain As String = SecureRandom.RandomString(500)
         Assert.Equal(500, plain.Length)
-        Assert.True(plain.All(Function(c) Char.IsLetter(c) OrElse (c >= "0"c AndAlso c <= "8"c)))
+        Assert.True(plain.All(Function(c) Char.IsLetter(c) OrElse (c >= "0"c AndAlso c <= "9"c)))
         Assert.Contains(SecureRandom.RandomString(500, True), Function(c) "%$@!*".Contains(c))
         Assert.Equal(String.Empty, SecureRandom.RandomString(0))
     End Sub
