@@ -1,6 +1,7 @@
 using Aspose.Email.Clients.Exchange.WebService;
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Windows.Forms;
 
 public sealed partial class AccountImportForm : Form
@@ -65,8 +66,7 @@ public sealed partial class AccountImportForm : Form
                         ','
                     });
                     lstVwPstData.Text = info[0];
-                    lstVwPstData.Name = info[0];
-                    if (!this.mailboxListView.Items.ContainsKey(info[0]))
+                    if (!this.GetAccountNames().Contains(info[0], StringComparer.OrdinalIgnoreCase))
                     {
                         this.GetAccountNames().Add(info[0]);
                         this.mailboxListView.Items.Add(lstVwPstData);
