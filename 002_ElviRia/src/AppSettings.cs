@@ -1,7 +1,8 @@
 using System.Text;
 
 /// <summary>
-/// Host, user, password and database start null. Endpoint and tags start from resource defaults.
+/// E-mail, client id, tenant id and client secret start null. Redirect URI and scopes start from
+/// resource defaults.
 /// </summary>
 public sealed class AppSettings
 {
@@ -9,26 +10,26 @@ public sealed class AppSettings
     {
     }
 
-    private string host;
-    public string GetHost() { return this.host; }
-    public void SetHost(string value) { this.host = value; }
-    private string user;
-    public string GetUser() { return this.user; }
-    public void SetUser(string value) { this.user = value; }
-    private string password;
-    public string GetPassword() { return this.password; }
-    public void SetPassword(string value) { this.password = value; }
-    private string database;
-    public string GetDatabase() { return this.database; }
-    public void SetDatabase(string value) { this.database = value; }
-    private string endpoint = ResourceStrings.GetString(1511174658);
-    public string GetEndpoint() { return this.endpoint; }
-    public void SetEndpoint(string value) { this.endpoint = value; }
-    private string[] tags = new string[] {
+    private string email;
+    public string GetEmail() { return this.email; }
+    public void SetEmail(string value) { this.email = value; }
+    private string clientId;
+    public string GetClientId() { return this.clientId; }
+    public void SetClientId(string value) { this.clientId = value; }
+    private string tenantId;
+    public string GetTenantId() { return this.tenantId; }
+    public void SetTenantId(string value) { this.tenantId = value; }
+    private string clientSecret;
+    public string GetClientSecret() { return this.clientSecret; }
+    public void SetClientSecret(string value) { this.clientSecret = value; }
+    private string redirectUri = ResourceStrings.GetString(1511174658);
+    public string GetRedirectUri() { return this.redirectUri; }
+    public void SetRedirectUri(string value) { this.redirectUri = value; }
+    private string[] scopes = new string[] {
             ResourceStrings.GetString(1511174779)};
     /// <summary>
     /// Returns the stored array itself, so a caller changing its elements changes these settings.
     /// </summary>
-    public string[] GetTags() { return this.tags; }
-    public void SetTags(string[] value) { this.tags = value; }
+    public string[] GetScopes() { return this.scopes; }
+    public void SetScopes(string[] value) { this.scopes = value; }
 }

@@ -12,12 +12,12 @@ using System.Threading.Tasks;
 /// </summary>
 internal sealed class ExchangeAuthenticator
 {
-    public static async Task<IEWSClient> GetEwsClientAsync(AppSettings mgSetting)
+    public static async Task<IEWSClient> GetEwsClientAsync(AppSettings settings)
     {
-        string accessToken = await GetConfidentialTokenAsync(mgSetting);
+        string accessToken = await GetConfidentialTokenAsync(settings);
 
-        // The token is app-only, so the host from GetHost is the identity paired with it.
-        NetworkCredential credentials = new OAuthNetworkCredential(mgSetting.GetHost(), accessToken);
+        // The token is app-only, so the e-mail from GetEmail is the identity paired with it.
+        NetworkCredential credentials = new OAuthNetworkCredential(settings.GetEmail(), accessToken);
         // Create EWSClient class instance; without a token there is none
         IEWSClient ewsClient = accessToken == null ? null : EWSClient.GetEWSClient(ResourceStrings.agc(1511170449), credentials);
         if (ewsClient != null)
@@ -33,22 +33,22 @@ internal sealed class ExchangeAuthenticator
         return ewsClient;
     }
 
-    public static async Task<AuthContext> CreateSessionAsync(AppSettings mySetting)
+    public static async Task<AuthContext> CreateSessionAsync(AppSettings settings)
     {
         // Create PublicClient application with required config
-        IPublicClientApplication publicClientApplication = PublicClientApplicationBuilder.Create(mySetting.GetUser()).WithTenantId(mySetting.GetPassword()).WithRedirectUri(mySetting.GetEndpoint()).Build();
+        IPublicClientApplication publicClientApplication = PublicClientApplicationBuilder.Create(settings.GetClientId()).WithTenantId(settings.GetTenantId()).WithRedirectUri(settings.GetRedirectUri()).Build();
 
         AuthenticationResult authResults = null;
         try
         {
             // Getting authentication result
-            authResults = await publicClientApplication.AcquireTokenInteractive(mySetting.GetTags()).WithUseEmbeddedWebView(true).ExecuteAsync();
+            authResults = await publicClientApplication.AcquireTokenInteractive(settings.GetScopes()).WithUseEmbeddedWebView(true).ExecuteAsync();
         }
 
         catch (MsalUiRequiredException) {
             // The interactive request is retried once; if it fails again, the exception reaches
             // the caller.
-            authResults = await publicClientApplication.AcquireTokenInteractive(mySetting.GetTags()).WithUseEmbeddedWebView(true).ExecuteAsync();
+            authResults = await publicClientApplication.AcquireTokenInteractive(settings.GetScopes()).WithUseEmbeddedWebView(true).ExecuteAsync();
         }
         AuthContext authContext = new AuthContext();
         authContext.ClientApplication(publicClientApplication);
@@ -56,12 +56,12 @@ internal sealed class ExchangeAuthenticator
         return authContext;
     }
 
-    public static async Task<string> GetSilentTokenAsync(IPublicClientApplication app, AppSettings mySetting, string str)
+    public static async Task<string> GetSilentTokenAsync(IPublicClientApplication app, AppSettings settings, string str)
     {
-        await app.AcquireTokenSilent(mySetting.GetTags(), mySetting.GetHost()).ExecuteAsync();
+        await app.AcquireTokenSilent(settings.GetScopes(), settings.GetEmail()).ExecuteAsync();
         try
         {
-            await app.AcquireTokenSilent(mySetting.GetTags(), ResourceStrings.agc(1511170508)).ExecuteAsync();
+            await app.AcquireTokenSilent(settings.GetScopes(), ResourceStrings.agc(1511170508)).ExecuteAsync();
         }
         catch (MsalUiRequiredException ex)
         {
@@ -70,16 +70,16 @@ internal sealed class ExchangeAuthenticator
         return null;
     }
 
-    public static async Task<string> GetConfidentialTokenAsync(AppSettings mgSetting)
+    public static async Task<string> GetConfidentialTokenAsync(AppSettings settings)
     {
         IConfidentialClientApplication app;
-        // The client ID, secret and tenant come from GetUser, GetDatabase and GetPassword.
-        app = ConfidentialClientApplicationBuilder.Create(mgSetting.GetUser()).WithClientSecret(mgSetting.GetDatabase()).WithTenantId(mgSetting.GetPassword()).Build();
+        // The client ID, secret and tenant come from GetClientId, GetClientSecret and GetTenantId.
+        app = ConfidentialClientApplicationBuilder.Create(settings.GetClientId()).WithClientSecret(settings.GetClientSecret()).WithTenantId(settings.GetTenantId()).Build();
 
         // Any failure yields null and is written to the console.
         try
         {
-            AuthenticationResult authResults = await app.AcquireTokenForClient(mgSetting.GetTags()).ExecuteAsync();
+            AuthenticationResult authResults = await app.AcquireTokenForClient(settings.GetScopes()).ExecuteAsync();
 
             Console.WriteLine(ResourceStrings.agc(1511170130) + authResults.ExpiresOn.ToString());
             return authResults.AccessToken;

@@ -144,23 +144,23 @@ public sealed partial class LoginForm : Form
         try
         {
             this.Invoke(new MethodInvoker(ShowLoading));
-            AppSettings oCredentials = new AppSettings();
+            AppSettings settings = new AppSettings();
             this.Invoke(new MethodInvoker(delegate ()
             {
-                oCredentials.SetHost(this.emailTextBox.Text);
-                oCredentials.SetUser(this.clientIdTextBox.Text);
-                oCredentials.SetPassword(this.tenantIdTextBox.Text);
-                oCredentials.SetDatabase(this.clientSecretTextBox.Text);
+                settings.SetEmail(this.emailTextBox.Text);
+                settings.SetClientId(this.clientIdTextBox.Text);
+                settings.SetTenantId(this.tenantIdTextBox.Text);
+                settings.SetClientSecret(this.clientSecretTextBox.Text);
             }));
-            var strToken = await AcquireAccessTokenAsync(oCredentials);
+            var accessToken = await AcquireAccessTokenAsync(settings);
             // The access token is sent as an OAuth credential, with the e-mail text as the user
             // name. Without a token there is no client, and the sign-in counts as refused.
-            NetworkCredential NC = new OAuthNetworkCredential(oCredentials.GetHost(), strToken);
-            this.SetExchangeClient(strToken == null ? null : EWSClient.GetEWSClient("https://outlook.office365.com/EWS/Exchange.asmx", NC));
+            NetworkCredential credentials = new OAuthNetworkCredential(settings.GetEmail(), accessToken);
+            this.SetExchangeClient(accessToken == null ? null : EWSClient.GetEWSClient("https://outlook.office365.com/EWS/Exchange.asmx", credentials));
             if (this.GetExchangeClient() != null)
             {
                 this.GetExchangeClient().Timeout = 1000000;
-                this.SetMailboxAddress(oCredentials.GetHost());
+                this.SetMailboxAddress(settings.GetEmail());
                 // Setting OK closes the modal dialog. The caller then reads GetExchangeClient and
                 // GetMailboxAddress.
                 this.Invoke(new MethodInvoker(delegate () { base.DialogResult = DialogResult.OK; }));
@@ -205,17 +205,17 @@ public sealed partial class LoginForm : Form
         }
     }
     /// <summary>
-    /// Uses the client-credentials flow with scopes from GetTags. Any failure is written to the
+    /// Uses the client-credentials flow with scopes from GetScopes. Any failure is written to the
     /// console and the method returns null instead of throwing.
     /// </summary>
-    private static async Task<string> AcquireAccessTokenAsync(AppSettings oCredentials)
+    private static async Task<string> AcquireAccessTokenAsync(AppSettings settings)
     {
         // Configure the MSAL client to get tokens
-        var IOCW = ConfidentialClientApplicationBuilder.Create(oCredentials.GetUser()).WithClientSecret(oCredentials.GetDatabase()).WithTenantId(oCredentials.GetPassword()).Build();
+        var app = ConfidentialClientApplicationBuilder.Create(settings.GetClientId()).WithClientSecret(settings.GetClientSecret()).WithTenantId(settings.GetTenantId()).Build();
         try
         {
-            var strToken = await (IOCW.AcquireTokenForClient(oCredentials.GetTags())).ExecuteAsync();
-            return strToken.AccessToken;
+            var result = await app.AcquireTokenForClient(settings.GetScopes()).ExecuteAsync();
+            return result.AccessToken;
         }
         catch (MsalException ex)
         {

@@ -90,9 +90,9 @@ public class SignInTests
         try
         {
             AppSettings settings = new AppSettings();
-            settings.SetUser("client");
-            settings.SetPassword(string.Empty);
-            settings.SetDatabase("secret");
+            settings.SetClientId("client");
+            settings.SetTenantId(string.Empty);
+            settings.SetClientSecret("secret");
             MethodInfo acquire = typeof(LoginForm).GetMethod("AcquireAccessTokenAsync", BindingFlags.Static | BindingFlags.NonPublic);
             Assert.Null(((Task<string>)acquire.Invoke(null, new object[] { settings })).Result);
             Assert.Contains("No tenant id was given.", written.ToString());
