@@ -19,7 +19,7 @@ internal sealed class ExchangeAuthenticator
         // The token is app-only, so the e-mail from GetEmail is the identity paired with it.
         NetworkCredential credentials = new OAuthNetworkCredential(settings.GetEmail(), accessToken);
         // Create EWSClient class instance; without a token there is none
-        IEWSClient ewsClient = accessToken == null ? null : EWSClient.GetEWSClient(ResourceStrings.agc(1511170449), credentials);
+        IEWSClient ewsClient = accessToken == null ? null : EWSClient.GetEWSClient(ResourceStrings.GetString(1511170449), credentials);
         if (ewsClient != null)
         {
             // Set explicit Timeout
@@ -28,7 +28,7 @@ internal sealed class ExchangeAuthenticator
         else
         {
             // Show Error Message
-            MessageBox.Show(ResourceStrings.agc(1511170535), ResourceStrings.agc(1511170496), MessageBoxButtons.OK, MessageBoxIcon.Hand);
+            MessageBox.Show(ResourceStrings.GetString(1511170535), ResourceStrings.GetString(1511170496), MessageBoxButtons.OK, MessageBoxIcon.Hand);
         }
         return ewsClient;
     }
@@ -61,7 +61,7 @@ internal sealed class ExchangeAuthenticator
         await app.AcquireTokenSilent(settings.GetScopes(), settings.GetEmail()).ExecuteAsync();
         try
         {
-            await app.AcquireTokenSilent(settings.GetScopes(), ResourceStrings.agc(1511170508)).ExecuteAsync();
+            await app.AcquireTokenSilent(settings.GetScopes(), ResourceStrings.GetString(1511170508)).ExecuteAsync();
         }
         catch (MsalUiRequiredException ex)
         {
@@ -81,7 +81,7 @@ internal sealed class ExchangeAuthenticator
         {
             AuthenticationResult authResults = await app.AcquireTokenForClient(settings.GetScopes()).ExecuteAsync();
 
-            Console.WriteLine(ResourceStrings.agc(1511170130) + authResults.ExpiresOn.ToString());
+            Console.WriteLine(ResourceStrings.GetString(1511170130) + authResults.ExpiresOn.ToString());
             return authResults.AccessToken;
         }
         catch (MsalException e)
@@ -90,7 +90,7 @@ internal sealed class ExchangeAuthenticator
         }
         catch (Exception exception)
         {
-            Console.WriteLine(string.Format(ResourceStrings.agc(1511170494), exception));
+            Console.WriteLine(string.Format(ResourceStrings.GetString(1511170494), exception));
         }
         return null;
     }
