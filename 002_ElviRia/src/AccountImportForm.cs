@@ -16,10 +16,10 @@ public sealed partial class AccountImportForm : Form
     /// <summary>
     /// The client is only stored for the caller; nothing in this form uses it.
     /// </summary>
-    public AccountImportForm(IEWSClient oService)
+    public AccountImportForm(IEWSClient client)
     {
         this.InitializeComponent();
-        this.SetClient(oService);
+        this.SetClient(client);
     }
 
     public List<string> GetAccountNames()
@@ -49,27 +49,26 @@ public sealed partial class AccountImportForm : Form
             this.csvPathTextBox.Text = this.openCsvFileDialog.FileName;
             try
             {
-                string[] strData = System.IO.File.ReadAllLines(this.csvPathTextBox.Text);
+                string[] lines = System.IO.File.ReadAllLines(this.csvPathTextBox.Text);
                 // Clearing happens after ReadAllLines, so a failed read keeps the previous list
                 // and view and only shows the exception message.
                 this.mailboxListView.Items.Clear();
                 // This clears the same list instance that SetAccountNames handed in, so the
                 // caller's reference sees the change.
                 this.GetAccountNames().Clear();
-                string[] array = strData;
-                for (int i = 0; i < array.Length; i++)
+                for (int i = 0; i < lines.Length; i++)
                 {
-                    string str = array[i];
-                    ListViewItem lstVwPstData = new ListViewItem();
-                    string[] info = str.Split(new char[]
+                    string line = lines[i];
+                    ListViewItem mailboxItem = new ListViewItem();
+                    string[] fields = line.Split(new char[]
                     {
                         ','
                     });
-                    lstVwPstData.Text = info[0];
-                    if (!this.GetAccountNames().Contains(info[0], StringComparer.OrdinalIgnoreCase))
+                    mailboxItem.Text = fields[0];
+                    if (!this.GetAccountNames().Contains(fields[0], StringComparer.OrdinalIgnoreCase))
                     {
-                        this.GetAccountNames().Add(info[0]);
-                        this.mailboxListView.Items.Add(lstVwPstData);
+                        this.GetAccountNames().Add(fields[0]);
+                        this.mailboxListView.Items.Add(mailboxItem);
                     }
                 }
             }
@@ -110,8 +109,8 @@ public sealed partial class AccountImportForm : Form
     }
     private void HelpVideoLinkLabel_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
     {
-        SplashForm2 fdAzureDomain = new SplashForm2();
-        fdAzureDomain.ShowDialog();
-        fdAzureDomain.Dispose();
+        SplashForm2 helpVideoForm = new SplashForm2();
+        helpVideoForm.ShowDialog();
+        helpVideoForm.Dispose();
     }
 }
