@@ -11,7 +11,7 @@ Friend NotInheritable Class ImageResources
         Return BlankImage(80, 80)
     End Function
 
-    Public Shared Function Logo80a() As Image
+    Public Shared Function ActivationLogo() As Image
         Return BlankImage(80, 80)
     End Function
 

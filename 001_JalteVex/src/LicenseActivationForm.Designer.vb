@@ -163,7 +163,7 @@ Partial Class LicenseActivationForm
         '
         'LogoPictureBox
         '
-        Me.LogoPictureBox.Image = ImageResources.Logo80a()
+        Me.LogoPictureBox.Image = ImageResources.ActivationLogo()
         Me.LogoPictureBox.Location = New System.Drawing.Point(12, 18)
         Me.LogoPictureBox.Name = ResourceStringCache.GetString(2102028955)
         Me.LogoPictureBox.Size = New System.Drawing.Size(80, 80)

@@ -50,7 +50,7 @@ Partial Friend Class NagScreenForm
         '
         'LogoPictureBox
         '
-        Me.LogoPictureBox.Image = CType(ImageResources.Logo(), System.Drawing.Image)
+        Me.LogoPictureBox.Image = ImageResources.Logo()
         Me.LogoPictureBox.Location = New System.Drawing.Point(10, 10)
         Me.LogoPictureBox.Margin = New System.Windows.Forms.Padding(2)
         Me.LogoPictureBox.Name = "PictureBox1"

@@ -62,7 +62,7 @@ public sealed class AboutForm : Form
         this.headerPanel.Size =
             new System.Drawing.Size(520, 100);
         this.headerPanel.TabIndex = 24;
-        this.logoPictureBox.Image = AppResources.BitmapResource10();
+        this.logoPictureBox.Image = AppResources.AboutLogo();
         this.logoPictureBox.Location =
             new System.Drawing.Point(339, 26);
         this.logoPictureBox.Name = ResourceStrings.GetString(1511174304);

@@ -17,7 +17,7 @@ public static class AppResources
         }
     }
 
-    public static Bitmap BitmapResource10()
+    public static Bitmap AboutLogo()
     {
         return new Bitmap(162, 44);
     }
