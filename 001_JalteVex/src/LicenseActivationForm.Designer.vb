@@ -34,8 +34,8 @@ Partial Class LicenseActivationForm
         Me.KeyTextBox = New System.Windows.Forms.TextBox()
         Me.BrowseLabel = New System.Windows.Forms.Label()
         Me.LogoPictureBox = New System.Windows.Forms.PictureBox()
-        Me.SerialButton = New System.Windows.Forms.Button()
-        Me.ShowKeyButton = New System.Windows.Forms.Button()
+        Me.DeactivateButton = New System.Windows.Forms.Button()
+        Me.OfflineActivationButton = New System.Windows.Forms.Button()
         Me.ActionPanel = New System.Windows.Forms.FlowLayoutPanel()
         Me.RetryButton = New System.Windows.Forms.Button()
         Me.DeleteLicenseButton = New System.Windows.Forms.Button()
@@ -171,29 +171,29 @@ Partial Class LicenseActivationForm
         Me.LogoPictureBox.TabIndex = 5
         Me.LogoPictureBox.TabStop = False
         '
-        'SerialButton
+        'DeactivateButton
         '
-        Me.SerialButton.Location = New System.Drawing.Point(3, 3)
-        Me.SerialButton.Name = ResourceStringCache.GetString(2102023688)
-        Me.SerialButton.Size = New System.Drawing.Size(120, 25)
-        Me.SerialButton.TabIndex = 7
-        Me.SerialButton.Text = ResourceStringCache.GetString(2102027326)
-        Me.SerialButton.UseVisualStyleBackColor = True
+        Me.DeactivateButton.Location = New System.Drawing.Point(3, 3)
+        Me.DeactivateButton.Name = ResourceStringCache.GetString(2102023688)
+        Me.DeactivateButton.Size = New System.Drawing.Size(120, 25)
+        Me.DeactivateButton.TabIndex = 7
+        Me.DeactivateButton.Text = ResourceStringCache.GetString(2102027326)
+        Me.DeactivateButton.UseVisualStyleBackColor = True
         '
-        'ShowKeyButton
+        'OfflineActivationButton
         '
-        Me.ShowKeyButton.Location = New System.Drawing.Point(129, 3)
-        Me.ShowKeyButton.Name = ResourceStringCache.GetString(2102022649)
-        Me.ShowKeyButton.Size = New System.Drawing.Size(120, 25)
-        Me.ShowKeyButton.TabIndex = 8
-        Me.ShowKeyButton.Text = ResourceStringCache.GetString(2102027284)
-        Me.ShowKeyButton.UseVisualStyleBackColor = True
+        Me.OfflineActivationButton.Location = New System.Drawing.Point(129, 3)
+        Me.OfflineActivationButton.Name = ResourceStringCache.GetString(2102022649)
+        Me.OfflineActivationButton.Size = New System.Drawing.Size(120, 25)
+        Me.OfflineActivationButton.TabIndex = 8
+        Me.OfflineActivationButton.Text = ResourceStringCache.GetString(2102027284)
+        Me.OfflineActivationButton.UseVisualStyleBackColor = True
         '
         'ActionPanel
         '
         Me.ActionPanel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.ActionPanel.Controls.Add(Me.SerialButton)
-        Me.ActionPanel.Controls.Add(Me.ShowKeyButton)
+        Me.ActionPanel.Controls.Add(Me.DeactivateButton)
+        Me.ActionPanel.Controls.Add(Me.OfflineActivationButton)
         Me.ActionPanel.Controls.Add(Me.RetryButton)
         Me.ActionPanel.Controls.Add(Me.DeleteLicenseButton)
         Me.ActionPanel.Controls.Add(Me.CopyHardwareIdButton)
@@ -302,8 +302,8 @@ Partial Class LicenseActivationForm
     Friend WithEvents KeyTextBox As System.Windows.Forms.TextBox
     Friend WithEvents BrowseLabel As System.Windows.Forms.Label
     Friend WithEvents LogoPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents SerialButton As System.Windows.Forms.Button
-    Friend WithEvents ShowKeyButton As System.Windows.Forms.Button
+    Friend WithEvents DeactivateButton As System.Windows.Forms.Button
+    Friend WithEvents OfflineActivationButton As System.Windows.Forms.Button
     Friend WithEvents ActionPanel As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents RetryButton As System.Windows.Forms.Button
     Friend WithEvents DeleteLicenseButton As System.Windows.Forms.Button

@@ -19,7 +19,7 @@ Friend NotInheritable Class LicenseActivationForm
     Friend Property Licensing As TLLInterface = Nothing
     Friend Property Messages As List(Of String) = New List(Of String)
     Friend Property IsBusy As Boolean = False
-    Private bBrowse As Boolean = False
+    Private bOnlineMode As Boolean = False
 
     Private Delegate Sub UiAction()
 #End Region
@@ -27,10 +27,10 @@ Friend NotInheritable Class LicenseActivationForm
 #Region "Startup & Teardown"
 
     Private Sub OkButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OkButton.Click
-        ' bBrowse is True only in the online layout set up by init_UI, where OK activates the
+        ' bOnlineMode is True only in the online layout set up by init_UI, where OK activates the
         ' serial; otherwise OK registers the text box contents, usually a path chosen by
         ' ImportFile.
-        If bBrowse Then
+        If bOnlineMode Then
             doActivateSerial()
         Else
             doActivateNewFile()
@@ -98,8 +98,8 @@ Friend NotInheritable Class LicenseActivationForm
         PurchaseButton.Text = Messages(17)
         BrowseLabel.Text = Messages(18)
         Me.ToolTips.SetToolTip(Me.ExpandPictureBox, Messages(20)) 'expand/collapse
-        SerialButton.Text = Messages(21)
-        ShowKeyButton.Text = Messages(22)
+        DeactivateButton.Text = Messages(21)
+        OfflineActivationButton.Text = Messages(22)
         RetryButton.Text = Messages(23)
         DeleteLicenseButton.Text = Messages(24)
         CopyHardwareIdButton.Text = Messages(25)
@@ -112,7 +112,7 @@ Friend NotInheritable Class LicenseActivationForm
     Private Sub init_UI()
 
         'hide the options panel.
-        ShowOptions()
+        HideOptions()
 
         If Me.PurchaseUrl = String.Empty Then
             PurchaseButton.Visible = False
@@ -127,10 +127,10 @@ Friend NotInheritable Class LicenseActivationForm
         End If
 
         If (Licensing.InitChunk.APIURL <> String.Empty) And (Licensing.InitChunk.APIURL <> ResourceStringCache.GetString(2102022435)) Then
-            bBrowse = True
-            ' SerialButton starts deactivation, so it is disabled here; DeleteLicenseButton is
+            bOnlineMode = True
+            ' DeactivateButton starts deactivation, so it is disabled here; DeleteLicenseButton is
             ' disabled when no license is stored.
-            SerialButton.Enabled = False
+            DeactivateButton.Enabled = False
             If Licensing.MyLicense Is Nothing Then DeleteLicenseButton.Enabled = False
             SetUIFor_Online()
             Exit Sub
@@ -141,7 +141,7 @@ Friend NotInheritable Class LicenseActivationForm
         If Licensing.MyLicense Is Nothing Then DeleteLicenseButton.Enabled = False
     End Sub
 
-    Private Function getTransferButtonEnabled() As Boolean
+    Private Function getDeactivateButtonEnabled() As Boolean
         ' Same test as the online branch of init_UI; it decides whether the deactivation button is
         ' offered.
         If (Licensing.InitChunk.APIURL <> String.Empty) And (Licensing.InitChunk.APIURL <> ResourceStringCache.GetString(2102022435)) Then
@@ -159,16 +159,16 @@ Friend NotInheritable Class LicenseActivationForm
         If KeyGroup.Visible = False Then Me.Height += 65
         SerialGroup.Height += 65
         'set demo controls
-        bBrowse = False
+        bOnlineMode = False
         KeyGroup.Visible = False
         BrowseLabel.Visible = True
         BrowseLabel.Top = SerialGroup.Top + SerialGroup.Height + 2
         'set activation state
         StatusLabel.Text = Messages(1) & Licensing.GetActualHardwareID
         SerialGroup.Text = Messages(19)
-        ShowKeyButton.Visible = False
+        OfflineActivationButton.Visible = False
         RetryButton.Visible = False
-        SerialButton.Visible = False
+        DeactivateButton.Visible = False
 
     End Sub
 
@@ -393,7 +393,7 @@ Friend NotInheritable Class LicenseActivationForm
     ''' starts hidden, and this removes that space. Callers elsewhere check ActionPanel.Visible
     ''' first, because a second call would shift everything again.
     ''' </summary>
-    Private Sub ShowOptions()
+    Private Sub HideOptions()
 
         ' Visible while the form shrinks, so that the bottom-anchored panel moves with it (a hidden
         ' one stays put under Mono); hidden again below.
@@ -412,11 +412,11 @@ Friend NotInheritable Class LicenseActivationForm
     End Sub
 
     'show the options panel.
-    Private Sub ShowOptions2()
+    Private Sub ShowOptions()
 
         'expand the form so it all shows up
         Me.Height += ActionPanel.Height
-        ' Exact inverse of ShowOptions; the two must stay paired or controls drift by
+        ' Exact inverse of HideOptions; the two must stay paired or controls drift by
         ' ActionPanel.Height.
         PurchaseButton.Top -= ActionPanel.Height
         ButtonLayout.Top -= ActionPanel.Height
@@ -432,7 +432,7 @@ Friend NotInheritable Class LicenseActivationForm
     ''' <summary>
     ''' Switches to the demo layout and reveals the manual activation button.
     ''' </summary>
-    Private Sub ShowKeyButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowKeyButton.Click
+    Private Sub OfflineActivationButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OfflineActivationButton.Click
         ManualActivationButton.Visible = True
         SetUIFor_Demo()
     End Sub
@@ -440,7 +440,7 @@ Friend NotInheritable Class LicenseActivationForm
     ''' <summary>
     ''' Starts deactivation.
     ''' </summary>
-    Private Sub SerialButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SerialButton.Click
+    Private Sub DeactivateButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeactivateButton.Click
         StartDeactivate()
     End Sub
 
@@ -522,7 +522,7 @@ Friend NotInheritable Class LicenseActivationForm
         CloseButton.Text = Messages(5) 'close
         CloseButton.Enabled = True
 
-        If ActionPanel.Visible Then ShowOptions()
+        If ActionPanel.Visible Then HideOptions()
         ExpandPictureBox.Visible = False
         OkButton.Visible = False
         PurchaseButton.Visible = False
@@ -538,7 +538,7 @@ Friend NotInheritable Class LicenseActivationForm
         StatusLabel.Text = Messages(30) & ResourceStringCache.GetString(2102022374) & Licensing.MyLicense.OwnerName
         CloseButton.Text = Messages(5) 'close
 
-        If ActionPanel.Visible = False Then ShowOptions2()
+        If ActionPanel.Visible = False Then ShowOptions()
 
         ExpandPictureBox.Visible = False
         OkButton.Visible = False
@@ -547,12 +547,12 @@ Friend NotInheritable Class LicenseActivationForm
         KeyGroup.Visible = False
         BrowseLabel.Visible = False
 
-        ShowKeyButton.Visible = False
+        OfflineActivationButton.Visible = False
         RetryButton.Visible = False
         CopyHardwareIdButton.Visible = False
         ManualActivationButton.Visible = False
 
-        SerialButton.Visible = getTransferButtonEnabled()
+        DeactivateButton.Visible = getDeactivateButtonEnabled()
 
         ButtonLayout.Top = ActionPanel.Top
         ' Two buttons per row: 120 * 2 + 15 = 255 pixels.
@@ -562,9 +562,9 @@ Friend NotInheritable Class LicenseActivationForm
 
     Private Sub ExpandPictureBox_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExpandPictureBox.Click
         If ActionPanel.Visible Then
-            ShowOptions()
+            HideOptions()
         Else
-            ShowOptions2()
+            ShowOptions()
         End If
     End Sub
 
